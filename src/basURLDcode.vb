@@ -57,13 +57,13 @@ Module basURLDcode
 			End Select
 		Next
 
-		' A single byte keeps all eight bits. Longer sequences take four bits from the lead byte
-		' and six from each byte after it.
+		' A single byte keeps all eight bits. In a sequence of n bytes the lead byte's top n + 1
+		' bits mark the length, so it gives the 7 - n bits after them, and each byte after it six.
 		Select Case Len(strResult)
 			Case 8
 				w = strResult
 			Case Else
-				w = Mid(strResult, 5, 4)
+				w = Mid(strResult, Len(strResult) \ 8 + 2, 7 - Len(strResult) \ 8)
 				For i = 9 To Len(strResult) - 7 Step 8
 					' Adding 2 to i skips the two marker bits at the top of each continuation
 					' byte.
@@ -71,7 +71,8 @@ Module basURLDcode
 				Next
 		End Select
 
-		' Bits left over past a multiple of four are dropped.
+		' The bits are read four at a time, so zeros in front fill the first group.
+		w = StrDup((4 - Len(w) Mod 4) Mod 4, "0") & w
 		For i = 1 To Len(w) - 3 Step 4
 			a = Mid(w, i, 4)
 			Select Case a
@@ -109,7 +110,12 @@ Module basURLDcode
 					u = u & "F"
 			End Select
 		Next
-		utf8ToUnicode = ChrW(CInt(Val("&H" & u)))
+		' A code point past four hex digits lies beyond U+FFFF and becomes a surrogate pair.
+		If Len(u) > 4 Then
+			utf8ToUnicode = Char.ConvertFromUtf32(CInt(Val("&H" & u)))
+		Else
+			utf8ToUnicode = ChrW(CInt(Val("&H" & u)))
+		End If
 	End Function
 
 
@@ -121,6 +127,8 @@ Module basURLDcode
 		Dim i As Integer
 		Dim tmpStr As String
 		tmpStr = String.Empty
+		' A plain plus sign means a space. This runs before decoding, so %2B stays a plus sign.
+		strUrl = Replace(strUrl, "+", Space(1))
 		For i = 1 To Len(strUrl)
 			If Mid(strUrl, i, 1) <> "%" Then
 				tmpStr = tmpStr & Mid(strUrl, i, 1)
@@ -174,9 +182,7 @@ Module basURLDcode
 				End If
 			End If
 		Next
-		' This runs after decoding, so a plus sign produced by %2B also becomes a space.
-		strUrl = Replace(tmpStr, "+", Space(1))
-		urlDecode = strUrl
+		urlDecode = tmpStr
 	End Function
 
 

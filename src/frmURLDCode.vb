@@ -90,12 +90,15 @@ Public Class frmURLDCode
             Me.chkSharePointUrl.Checked = True
         End If
 
-        ' Only "1" sets a box. Any other value, or a missing key, leaves the state set in the
-        ' designer.
-        If PrivateProfileString.GetIni(Me.ProductName, "Hyperlink", _
-            String.Empty, Application.LocalUserAppDataPath & "\..\" & Me.ProductName & ".ini") = "1" Then
-            Me.chkHyperlink.Checked = True
-        End If
+        ' A saved "1" or "0" sets the box. Any other value, or a missing key, leaves the state set
+        ' in the designer.
+        Select Case PrivateProfileString.GetIni(Me.ProductName, "Hyperlink", _
+            String.Empty, Application.LocalUserAppDataPath & "\..\" & Me.ProductName & ".ini")
+            Case "1"
+                Me.chkHyperlink.Checked = True
+            Case "0"
+                Me.chkHyperlink.Checked = False
+        End Select
 
         Me.sbrStatus.Text = "[F1] バージョン情報"
 
@@ -128,17 +131,15 @@ Public Class frmURLDCode
         Me.txtUrlInput.Text = Clipboard.GetText.ToString
         Call urlEditProcess()
 
-        Me.txtUrlOutput.Text = strUrl
-
     End Sub
 
     Private Sub cmdOpenUrlInput_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdOpenUrlInput.Click
         Me.sbrStatus.Text = String.Empty
 
         strUrl = cleanText(Trim(Me.txtUrlInput.Text))
-        ' cleanText only removes characters. So if the trimmed input, cut to the cleaned length,
-        ' differs from the result, something was removed and the status line says so.
-        If Not strUrl = Strings.Left(Trim(Me.txtUrlInput.Text), Len(strUrl)) Then
+        ' cleanText only removes characters. So if the trimmed input differs from the result,
+        ' something was removed and the status line says so.
+        If Not strUrl = Trim(Me.txtUrlInput.Text) Then
             Me.sbrStatus.Text = "▲入力された文字列には制御文字が含まれていましたので、除いてURLを開きました。"
         End If
 
