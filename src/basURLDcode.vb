@@ -220,9 +220,9 @@ Module basURLDcode
 			' The prefix stops just before the slash that ends the host.
 			strPreUrl = Left(strLongUrl, intStart + intA - 1)
 			intInsert = InStr(strLongUrl, "=", CompareMethod.Text)
-			' With no "&", or with one before the first "=", the length passed to Mid is negative
-			' and Mid throws.
-			intEnd = InStr(strLongUrl, "&", CompareMethod.Text)
+			' The value runs from the first "=" to the next "&" after it, or to the end.
+			intEnd = InStr(intInsert + 1, strLongUrl, "&", CompareMethod.Text)
+			If intEnd = 0 Then intEnd = Len(strLongUrl) + 1
 			strEncodeSrc = Mid(strLongUrl, intInsert + 1, intEnd - intInsert - 1)
 			strDecodeSrc = GlobalObject.decodeURIComponent(strEncodeSrc)
 			urlDecodeNew = strPreUrl & strDecodeSrc
