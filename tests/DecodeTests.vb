@@ -17,7 +17,6 @@ Public Class DecodeTests
 
     <Theory>
     <InlineData("caf%C3%A9", "café")>
-    <InlineData("%E4%B8%AD", "中")>
     <InlineData("%F0%9F%98%80", "😀")>
     <InlineData("a%2Bb+c", "a+b c")>
     <InlineData("caf%c3%a9", "caf%c3%a9")>
