@@ -47,11 +47,13 @@ Public Class MainFormTests
         Dim frm As Form = StartMain()
         Press(frm, Keys.Control Or Keys.P)
         Dim dtmLimit As Date = Date.Now.AddSeconds(60)
-        Do Until dirPdf.Exists AndAlso dirPdf.GetFiles("*.pdf").Any(Function(f) f.LastWriteTime >= dtmStart) OrElse Date.Now > dtmLimit
+        Dim blnPrinted As Boolean = False
+        Do Until blnPrinted OrElse Date.Now > dtmLimit
             Threading.Thread.Sleep(500)
             dirPdf.Refresh()
+            blnPrinted = dirPdf.Exists AndAlso dirPdf.GetFiles("*.pdf").Any(Function(f) f.LastWriteTime >= dtmStart)
         Loop
-        Assert.True(dirPdf.Exists AndAlso dirPdf.GetFiles("*.pdf").Any(Function(f) f.LastWriteTime >= dtmStart), "no new PDF in " & dirPdf.FullName)
+        Assert.True(blnPrinted, "no new PDF in " & dirPdf.FullName)
     End Sub
 
     <Fact>
