@@ -186,7 +186,10 @@ Public Class frmURLDCode
         ' クリップボード文字列をすべて削除
         Call Clipboard.Clear()
         ' クリップボードに出力文字列テキストボックスの文字列を格納
-        Call Clipboard.SetText(Me.txtUrlOutput.Text)
+        ' SetText rejects empty text, so an empty output box leaves the clipboard empty.
+        If Me.txtUrlOutput.Text <> String.Empty Then
+            Call Clipboard.SetText(Me.txtUrlOutput.Text)
+        End If
 
     End Sub
 

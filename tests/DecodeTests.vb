@@ -38,8 +38,11 @@ Public Class DecodeTests
     End Sub
 
     <Fact>
-    Sub CtrlCCopiesTheOutputBox()
+    Sub CtrlCCopiesTheOutputBoxAndAnEmptyOneEmptiesTheClipboard()
         Dim frm As Form = StartMain()
+        Press(frm, Keys.Control Or Keys.C)
+        Assert.False(Clipboard.ContainsText)
+
         Paste(frm, "a%20b")
         Press(frm, Keys.Control Or Keys.C)
         Assert.Equal("<a b>", Clipboard.GetText)
