@@ -204,7 +204,7 @@ Public Class frmURLDCode
         Call urlEditProcess()
     End Sub
 
-    Private Sub chkDeleteAmp_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkSharePointUrl.Click
+    Private Sub chkSharePointUrl_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkSharePointUrl.Click
         Call urlEditProcess()
     End Sub
 
