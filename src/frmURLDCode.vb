@@ -128,7 +128,7 @@ Public Class frmURLDCode
     Private Sub cmdPaste_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdPaste.Click
         Me.sbrStatus.Text = String.Empty
 
-        Me.txtUrlInput.Text = Clipboard.GetText.ToString
+        Me.txtUrlInput.Text = Clipboard.GetText
         Call urlEditProcess()
 
     End Sub
