@@ -208,7 +208,7 @@ Module basURLDcode
 	Public Function urlDecodeNew(ByVal strLongUrl As String) As String
 		Dim intInsert, intEnd As Integer
 		Dim intStart As Integer
-		Dim intA As Integer
+		Dim intHostEnd As Integer
 		Dim strPreUrl As String, strEncodeSrc As String, strDecodeSrc As String
 		' This stays the result whenever any step throws, including when decodeURIComponent
 		' rejects a malformed escape.
@@ -216,9 +216,9 @@ Module basURLDcode
 		Try
 			' Points at the second slash of "://". Without "://", intStart is 2.
 			intStart = InStr(strLongUrl, "://", CompareMethod.Text) + 2
-			intA = InStr(Mid(strLongUrl, intStart + 1, Len(strLongUrl) - intStart), "/", CompareMethod.Text)
+			intHostEnd = InStr(Mid(strLongUrl, intStart + 1, Len(strLongUrl) - intStart), "/", CompareMethod.Text)
 			' The prefix stops just before the slash that ends the host.
-			strPreUrl = Left(strLongUrl, intStart + intA - 1)
+			strPreUrl = Left(strLongUrl, intStart + intHostEnd - 1)
 			intInsert = InStr(strLongUrl, "=", CompareMethod.Text)
 			' The value runs from the first "=" to the next "&" after it, or to the end.
 			intEnd = InStr(intInsert + 1, strLongUrl, "&", CompareMethod.Text)
